@@ -17,6 +17,7 @@ Namespace ASP
     <CompilerGlobalScope()>
     Public Class laundry_deptoutletmapping_aspx
         Inherits Global.Laundry_DeptOutletMapping
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' Shared by every instance of this page type. The string resource and the file dependency
@@ -1492,7 +1493,8 @@ Namespace ASP
             ' controls inside exist on every request, postback or not.
             ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control10))
             ctrl.ID = "UpdatePanel1"
-            CType(ctrl, IAttributeAccessor).SetAttribute("AssociatedUpdatePanelID", "UpdParameter")
+            ' Mono's UpdatePanel does not implement IAttributeAccessor; the attribute is set where it does.
+            TryCast(CObj(ctrl), IAttributeAccessor)?.SetAttribute("AssociatedUpdatePanelID", "UpdParameter")
             __BuildControl__control73(ctrl.Triggers)
             Return ctrl
         End Function
