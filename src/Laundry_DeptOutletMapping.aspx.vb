@@ -861,11 +861,11 @@ Partial Class Laundry_DeptOutletMapping
             ddlLLOutlet.Items.Insert(0, objDr)
             Dim DefaultLLoutlet As Object = New Object()
             DefaultLLoutlet = New LaundryBLL().GetDefaultLLoutlet(Trim(Session("HoCode")))
-            ' If the default code is not among the items, the SelectedValue setter throws. The
-            ' catch then shows the warning and logs the error.
+            ' If the default code is not among the items, FindByValue returns Nothing and selecting
+            ' it throws. The catch then shows the warning and logs the error.
             If Not (IsNothing(DefaultLLoutlet)) Then
 
-                ddlLLOutlet.SelectedValue = Trim(DefaultLLoutlet.ToString())
+                ddlLLOutlet.Items.FindByValue(Trim(DefaultLLoutlet.ToString())).Selected = True
             End If
 
         Catch ex As Exception
