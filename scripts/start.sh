@@ -19,6 +19,11 @@ if [ ${#missing[@]} -gt 0 ]; then
 fi
 
 dotnet build src/App.vbproj -nologo -v q >&2
+npm ci --no-audit --no-fund >&2
+mkdir -p site/jqueryui/js site/jqueryui/css/cupertino
+cp node_modules/jquery/dist/jquery.min.js node_modules/jquery-ui-dist/jquery-ui.min.js site/jqueryui/js/
+cp node_modules/jquery-ui-dist/jquery-ui.min.css site/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
+cp -r node_modules/jquery-ui-dist/images site/jqueryui/css/cupertino/
 
 service postgresql start >&2
 as_postgres() { runuser -u postgres -- psql -v ON_ERROR_STOP=1 -tAc "$1"; }
