@@ -19,6 +19,13 @@ Namespace Cylaza.Mediware.CAS.Core
         End Function
 
         ''' <summary>
+        ''' The hospital's departments, columns DP_CODE and DP_NAME.
+        ''' </summary>
+        Public Function GetDepartments(ByVal hospital As String) As DataTable
+            Return Database.Query("SELECT dp_code AS ""DP_CODE"", dp_name AS ""DP_NAME"" FROM department WHERE mh_code = @hospital ORDER BY dp_name", "hospital", hospital)
+        End Function
+
+        ''' <summary>
         ''' The laundry outlet stored for the hospital by the last save, Nothing where none is.
         ''' </summary>
         Public Function GetDefaultLLoutlet(ByVal hospital As String) As Object
