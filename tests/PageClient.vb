@@ -21,6 +21,13 @@ Public Class PageClient
     End Sub
 
     ''' <summary>
+    ''' Gets an address relative to the page's in the same session, as the page's script does.
+    ''' </summary>
+    Public Function [Get](ByVal relative As String) As String
+        Return client.GetStringAsync(New Uri(New Uri(Address), relative)).Result
+    End Function
+
+    ''' <summary>
     ''' Posts the form as a click on the named button, with name and value pairs set first.
     ''' </summary>
     Public Sub Click(ByVal button As String, ParamArray ByVal values() As String)

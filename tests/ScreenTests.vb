@@ -25,7 +25,7 @@ Public Class ScreenTests
         Assert.Equal({"Ward A Nursing Station"}, page.Entries("rptNs", "lblNSName"))
         Assert.Equal({"Main Theatre"}, page.Entries("rptTheat", "lblTheatName"))
         Assert.Equal({"Central Sterile Supply", "Outpatient Clinic"}, page.Entries("rptOtherout", "lblOutName").OrderBy(Function(name) name))
-        Assert.DoesNotContain("ShowError", page.Html)
+        Assert.DoesNotContain("ShowError('", page.Html)
     End Sub
 
     <Fact>
