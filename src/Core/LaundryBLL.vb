@@ -43,14 +43,12 @@ Namespace Cylaza.Mediware.CAS.Core
             Try
                 Using connection As NpgsqlConnection = Database.Open(), transaction As NpgsqlTransaction = connection.BeginTransaction()
                     For Each entry As LaundryOutletMappingDTO In dto.LstDeptDto.Concat(dto.LstNsDto).Concat(dto.LstTheatDto).Concat(dto.LstOtherDto)
-                        Dim code As String = If(entry.Type = "D", entry.DpCode, entry.OuCode)
+                        Dim values() As Object = {"hospital", dto.MultiHospitalCode, "type", entry.Type, "code", If(entry.Type = "D", entry.DpCode, entry.OuCode)}
                         If entry.Saved = 0 AndAlso entry.Removed = 0 Then
                             Database.Command(connection, transaction, "INSERT INTO laundry_outlet_mapping (mh_code, doc_type, dp_code, ou_code) " &
-                                             "VALUES (@hospital, @type, CASE WHEN @type = 'D' THEN @code END, CASE WHEN @type <> 'D' THEN @code END)",
-                                             {"hospital", dto.MultiHospitalCode, "type", entry.Type, "code", code}).ExecuteNonQuery()
+                                             "VALUES (@hospital, @type, CASE WHEN @type = 'D' THEN @code END, CASE WHEN @type <> 'D' THEN @code END)", values).ExecuteNonQuery()
                         ElseIf entry.Saved = 1 AndAlso entry.Removed = 1 Then
-                            Database.Command(connection, transaction, "DELETE FROM laundry_outlet_mapping WHERE mh_code = @hospital AND doc_type = @type AND COALESCE(dp_code, ou_code) = @code",
-                                             {"hospital", dto.MultiHospitalCode, "type", entry.Type, "code", code}).ExecuteNonQuery()
+                            Database.Command(connection, transaction, "DELETE FROM laundry_outlet_mapping WHERE mh_code = @hospital AND doc_type = @type AND COALESCE(dp_code, ou_code) = @code", values).ExecuteNonQuery()
                         End If
                     Next
                     Database.Command(connection, transaction, "UPDATE hospital SET ll_ou_code = @outlet WHERE mh_code = @hospital",
