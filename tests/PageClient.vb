@@ -38,9 +38,9 @@ Public Class PageClient
                 form(name) = If(Attribute(input.Value, "value"), "")
             End If
         Next
-        For Each list As Match In Regex.Matches(Html, "<select name=""([^""]*)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
-            Dim selected As Match = Regex.Match(list.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""")
-            form(list.Groups(1).Value) = If(selected.Success, selected.Groups(1).Value, Regex.Match(list.Groups(2).Value, "value=""([^""]*)""").Groups(1).Value)
+        For Each list As Match In Regex.Matches(Html, "<select name=""([^""]*)""")
+            Dim name As String = list.Groups(1).Value
+            form(name) = If(Selected(name), Regex.Match(ListHtml(name), "value=""([^""]*)""").Groups(1).Value)
         Next
         For i As Integer = 0 To values.Length - 1 Step 2
             form(values(i)) = values(i + 1)
@@ -67,14 +67,19 @@ Public Class PageClient
     ''' The value of the option selected in a list, Nothing where none is marked.
     ''' </summary>
     Public Function Selected(ByVal list As String) As String
-        Dim options As String = Regex.Match(Html, "<select name=""" & list & """[^>]*>(.*?)</select>", RegexOptions.Singleline).Groups(1).Value
-        Dim match As Match = Regex.Match(options, "<option selected=""selected"" value=""([^""]*)""")
+        Dim match As Match = Regex.Match(ListHtml(list), "<option selected=""selected"" value=""([^""]*)""")
         Return If(match.Success, match.Groups(1).Value, Nothing)
     End Function
 
     Public Function Options(ByVal list As String) As List(Of String)
-        Dim listHtml As String = Regex.Match(Html, "<select name=""" & list & """[^>]*>(.*?)</select>", RegexOptions.Singleline).Groups(1).Value
-        Return Regex.Matches(listHtml, ">([^<]*)</option>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToList()
+        Return Regex.Matches(ListHtml(list), ">([^<]*)</option>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The options of a list, as the page writes them.
+    ''' </summary>
+    Private Function ListHtml(ByVal list As String) As String
+        Return Regex.Match(Html, "<select name=""" & list & """[^>]*>(.*?)</select>", RegexOptions.Singleline).Groups(1).Value
     End Function
 
     Private Shared Function Attribute(ByVal tag As String, ByVal name As String) As String
