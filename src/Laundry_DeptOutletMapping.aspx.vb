@@ -233,6 +233,7 @@ Partial Class Laundry_DeptOutletMapping
                             row("DP_NAME") = DirectCast(.Items(i).FindControl("hidDpDesc"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidDPRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidDPSaved"), HtmlInputHidden).Value
+                            row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
                             newDeptTable.Rows.Add(row)
                         End With
 
@@ -371,6 +372,7 @@ Partial Class Laundry_DeptOutletMapping
                             row("NS_NAME") = DirectCast(.Items(i).FindControl("hdnNurName"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidNSRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidNSSaved"), HtmlInputHidden).Value
+                            row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
                             newDeptTable.Rows.Add(row)
                         End With
                     Next
@@ -497,6 +499,7 @@ Partial Class Laundry_DeptOutletMapping
                             row("THC_DESC") = DirectCast(.Items(i).FindControl("hdnthcdesc"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidThRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidThSaved"), HtmlInputHidden).Value
+                            row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
                             newDeptTable.Rows.Add(row)
                         End With
                     Next
@@ -625,6 +628,7 @@ Partial Class Laundry_DeptOutletMapping
                             row("OUC_TYPE") = DirectCast(.Items(i).FindControl("hdnOuType"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidOuRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidOuSaved"), HtmlInputHidden).Value
+                            row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
                             newDeptTable.Rows.Add(row)
                         End With
                     Next

@@ -39,6 +39,16 @@ Public Class EditingTests
     End Sub
 
     <Fact>
+    Public Sub Add_InEditMode_ReplacesTheEditedEntry()
+        page.Click(DeptAdd & "imgAddDept", DeptAdd & "hdnDeptCode", "D101", DeptAdd & "txtDepartment", "Cardiology")
+
+        page.Click(DeptAdd & "imgAddDept", "hdnMode", "E", DeptAdd & "hidDepfootritemslno", "1", DeptAdd & "hdnDeptCode", "D102", DeptAdd & "txtDepartment", "Orthopaedics")
+
+        Assert.Equal({"Orthopaedics"}, page.Entries("rptDepartments", "lblDepartmentName"))
+        Assert.DoesNotMatch("name=""hdnMode""[^>]*value=""E""", page.Html)
+    End Sub
+
+    <Fact>
     Public Sub Delete_UnsavedEntryLeavesTheList_SavedEntryStaysFlaggedRemoved()
         TestDatabase.Execute("INSERT INTO laundry_outlet_mapping (mh_code, doc_type, dp_code) VALUES (@p0, 'D', 'D101')", "MH01")
         page = New PageClient()
