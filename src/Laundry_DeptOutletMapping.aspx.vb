@@ -58,10 +58,10 @@ Partial Class Laundry_DeptOutletMapping
             Next
             Me.rptDepartments.DataSource = newDeptTable
             rptDepartments.DataBind()
-            ' Each code is appended with a leading comma, starting from the current hidden value.
-            ' With an empty start and codes D1 and D2 the result is ",D1,D2". The delete handlers
-            ' remove ",code", so they depend on that leading comma.
-            Dim value As String = hdnDeptId.Value
+            ' Each code is appended with a leading comma, starting from "-1", the field's first
+            ' value. With codes D1 and D2 the result is "-1,D1,D2". The delete handlers remove
+            ' ",code,", so they depend on that comma-separated format.
+            Dim value As String = "-1"
             For i As Integer = 0 To rptDepartments.Items.Count - 1
                 With rptDepartments
                     value = value + "," + DirectCast(.Items(i).FindControl("hdnDpCode"), HtmlInputHidden).Value
@@ -87,7 +87,7 @@ Partial Class Laundry_DeptOutletMapping
 
             Me.rptNs.DataSource = newNSTable
             rptNs.DataBind()
-            Dim valueNS As String = hdnNsId.Value
+            Dim valueNS As String = "-1"
             For ns As Integer = 0 To rptNs.Items.Count - 1
                 With rptNs
                     valueNS = valueNS + "," + DirectCast(.Items(ns).FindControl("hdnNSCode"), HtmlInputHidden).Value
@@ -112,7 +112,7 @@ Partial Class Laundry_DeptOutletMapping
             Next
             rptTheat.DataSource = NewThTable
             rptTheat.DataBind()
-            Dim valueTH As String = hdnTheatId.Value
+            Dim valueTH As String = "-1"
             For th As Integer = 0 To rptTheat.Items.Count - 1
                 With rptTheat
                     valueTH = valueTH + "," + DirectCast(.Items(th).FindControl("hdnthcode"), HtmlInputHidden).Value
@@ -142,7 +142,7 @@ Partial Class Laundry_DeptOutletMapping
             Next
             rptOtherout.DataSource = newOtherTable
             rptOtherout.DataBind()
-            Dim valueOTh As String = hdnOthId.Value
+            Dim valueOTh As String = "-1"
             For OTH As Integer = 0 To rptOtherout.Items.Count - 1
                 With rptOtherout
                     valueOTh = valueOTh + "," + DirectCast(.Items(OTH).FindControl("hdnitOuCode"), HtmlInputHidden).Value
@@ -273,7 +273,7 @@ Partial Class Laundry_DeptOutletMapping
                     Me.rptDepartments.DataSource = newDeptTable
                     rptDepartments.DataBind()
 
-                    Dim value As String = hdnDeptId.Value
+                    Dim value As String = "-1"
                     For i As Integer = 0 To rptDepartments.Items.Count - 1
                         With rptDepartments
                             value = value + "," + DirectCast(.Items(i).FindControl("hdnDpCode"), HtmlInputHidden).Value
@@ -312,10 +312,11 @@ Partial Class Laundry_DeptOutletMapping
                     newDeptTable.AcceptChanges()
                     Me.rptDepartments.DataSource = newDeptTable
                     rptDepartments.DataBind()
-                    ' Replace removes ",code", which relies on the comma-prefixed format built
-                    ' when the list is loaded or added to.
+                    ' Replace removes ",code," from the list with a comma appended, so a longer code
+                    ' that starts with this one stays whole. This relies on the comma-separated
+                    ' format built when the list is loaded or added to.
                     If hdnDeptId.Value.Trim().Contains(value.Trim()) Then
-                        hdnDeptId.Value = hdnDeptId.Value.Replace("," + value.Trim(), "")
+                        hdnDeptId.Value = (hdnDeptId.Value + ",").Replace("," + value.Trim() + ",", ",")
                     End If
                     hdnDeptId.Value = hdnDeptId.Value.TrimEnd(",")
                     With Me.rptDepartments.Controls(0).Controls(0)
@@ -406,7 +407,7 @@ Partial Class Laundry_DeptOutletMapping
 
                     Me.rptNs.DataSource = newDeptTable
                     rptNs.DataBind()
-                    Dim value As String = hdnNsId.Value
+                    Dim value As String = "-1"
                     For i As Integer = 0 To rptNs.Items.Count - 1
                         With rptNs
                             value = value + "," + DirectCast(.Items(i).FindControl("hdnNSCode"), HtmlInputHidden).Value
@@ -442,9 +443,10 @@ Partial Class Laundry_DeptOutletMapping
                     newDeptTable.AcceptChanges()
                     Me.rptNs.DataSource = newDeptTable
                     rptNs.DataBind()
-                    ' Removes ",code" from hdnNsId, so this depends on the leading-comma format.
+                    ' Removes ",code," from hdnNsId plus a comma, so this depends on the
+                    ' comma-separated format.
                     If hdnNsId.Value.Trim().Contains(value.Trim()) Then
-                        hdnNsId.Value = hdnNsId.Value.Replace("," + value.Trim(), "")
+                        hdnNsId.Value = (hdnNsId.Value + ",").Replace("," + value.Trim() + ",", ",")
                     End If
                     hdnNsId.Value = hdnNsId.Value.TrimEnd(",")
 
@@ -533,7 +535,7 @@ Partial Class Laundry_DeptOutletMapping
 
                     Me.rptTheat.DataSource = newDeptTable
                     rptTheat.DataBind()
-                    Dim value As String = hdnTheatId.Value
+                    Dim value As String = "-1"
                     For i As Integer = 0 To rptTheat.Items.Count - 1
                         With rptTheat
                             value = value + "," + DirectCast(.Items(i).FindControl("hdnthcode"), HtmlInputHidden).Value
@@ -569,9 +571,10 @@ Partial Class Laundry_DeptOutletMapping
                     newDeptTable.AcceptChanges()
                     Me.rptTheat.DataSource = newDeptTable
                     rptTheat.DataBind()
-                    ' Removes ",code" from hdnTheatId, which relies on the leading-comma format.
+                    ' Removes ",code," from hdnTheatId plus a comma, which relies on the
+                    ' comma-separated format.
                     If hdnTheatId.Value.Trim().Contains(value.Trim()) Then
-                        hdnTheatId.Value = hdnTheatId.Value.Replace("," + value.Trim(), "")
+                        hdnTheatId.Value = (hdnTheatId.Value + ",").Replace("," + value.Trim() + ",", ",")
                     End If
                     hdnTheatId.Value = hdnTheatId.Value.TrimEnd(",")
 
@@ -665,7 +668,7 @@ Partial Class Laundry_DeptOutletMapping
 
                     Me.rptOtherout.DataSource = newDeptTable
                     rptOtherout.DataBind()
-                    Dim value As String = hdnOthId.Value
+                    Dim value As String = "-1"
                     For i As Integer = 0 To rptOtherout.Items.Count - 1
                         With rptOtherout
                             value = value + "," + DirectCast(.Items(i).FindControl("hdnitOuCode"), HtmlInputHidden).Value
@@ -702,9 +705,10 @@ Partial Class Laundry_DeptOutletMapping
                     newDeptTable.AcceptChanges()
                     Me.rptOtherout.DataSource = newDeptTable
                     rptOtherout.DataBind()
-                    ' Removes ",code" from hdnOthId, which relies on the leading-comma format.
+                    ' Removes ",code," from hdnOthId plus a comma, which relies on the
+                    ' comma-separated format.
                     If hdnOthId.Value.Trim().Contains(value.Trim()) Then
-                        hdnOthId.Value = hdnOthId.Value.Replace("," + value.Trim(), "")
+                        hdnOthId.Value = (hdnOthId.Value + ",").Replace("," + value.Trim() + ",", ",")
                     End If
                     hdnOthId.Value = hdnOthId.Value.TrimEnd(",")
 
