@@ -814,7 +814,7 @@ Partial Class Laundry_DeptOutletMapping
                 If saveResult Then
 
                     _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully')", False)
-                    ' The save button is re-enabled in all three outcomes.
+                    ' The save button is re-enabled in every outcome, the catch below included.
                     RunScript("$('#btnSave').removeAttr('disabled');")
                     ' Reloading makes newly saved entries carry Saved = 1 and drops or refreshes
                     ' the flags of removed ones.
@@ -829,6 +829,8 @@ Partial Class Laundry_DeptOutletMapping
                 RunScript("$('#btnSave').removeAttr('disabled');")
             End If
         Catch ex As Exception
+            _genFun.RunScript(Me, "ShowError('Error','Error on Saving')", False)
+            RunScript("$('#btnSave').removeAttr('disabled');")
             _genFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , " + "Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
