@@ -345,12 +345,12 @@ Partial Class Laundry_DeptOutletMapping
     ''' </summary>
     Protected Sub rptNs_ItemCommand(ByVal source As Object, ByVal e As RepeaterCommandEventArgs) Handles rptNs.ItemCommand
         'Ns
-        Dim newDeptTable As New DataTable()
-        newDeptTable.Columns.Add("NS_CODE")
-        newDeptTable.Columns.Add("NS_NAME")
-        newDeptTable.Columns.Add("Removed")
-        newDeptTable.Columns.Add("Saved")
-        newDeptTable.Columns.Add("ItemSlno")
+        Dim newNSTable As New DataTable()
+        newNSTable.Columns.Add("NS_CODE")
+        newNSTable.Columns.Add("NS_NAME")
+        newNSTable.Columns.Add("Removed")
+        newNSTable.Columns.Add("Saved")
+        newNSTable.Columns.Add("ItemSlno")
         Dim row As DataRow
         Try
             Select Case e.CommandName
@@ -368,25 +368,25 @@ Partial Class Laundry_DeptOutletMapping
                     End With
                     For i As Integer = 0 To rptNs.Items.Count - 1
                         With rptNs
-                            row = newDeptTable.NewRow()
+                            row = newNSTable.NewRow()
                             row("NS_CODE") = DirectCast(.Items(i).FindControl("hdnNSCode"), HtmlInputHidden).Value
                             row("NS_NAME") = DirectCast(.Items(i).FindControl("hdnNurName"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidNSRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidNSSaved"), HtmlInputHidden).Value
                             row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
-                            newDeptTable.Rows.Add(row)
+                            newNSTable.Rows.Add(row)
                         End With
                     Next
-                    newDeptTable.AcceptChanges()
+                    newNSTable.AcceptChanges()
                     With Me.rptNs.Controls(0).Controls(0)
                         ' The outcomes match departments: an edit-mode match is reused, a new code
                         ' becomes a fresh row that is not saved and not removed, and any listed
                         ' code, even one flagged removed, is rejected.
-                        If newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidNsfootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
+                        If newNSTable.Select("ItemSlno='" + DirectCast(.FindControl("hidNsfootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
                             hdnMode.Value = ""
-                            row = newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidNsfootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
-                        ElseIf newDeptTable.Select("NS_CODE='" + DirectCast(.FindControl("hdnNsCode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            row = newDeptTable.NewRow()
+                            row = newNSTable.Select("ItemSlno='" + DirectCast(.FindControl("hidNsfootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
+                        ElseIf newNSTable.Select("NS_CODE='" + DirectCast(.FindControl("hdnNsCode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            row = newNSTable.NewRow()
                             row("Saved") = 0
                             row("Removed") = 0
                         Else
@@ -397,15 +397,15 @@ Partial Class Laundry_DeptOutletMapping
                         row("NS_CODE") = DirectCast(.FindControl("hdnNsCode"), HtmlInputHidden).Value
                         row("NS_NAME") = DirectCast(.FindControl("txtNs"), HtmlInputText).Value
 
-                        If newDeptTable.Select("NS_CODE='" + DirectCast(.FindControl("hdnNsCode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            newDeptTable.Rows.Add(row)
+                        If newNSTable.Select("NS_CODE='" + DirectCast(.FindControl("hdnNsCode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            newNSTable.Rows.Add(row)
                         End If
                     End With
 
                     'end
-                    newDeptTable.AcceptChanges()
+                    newNSTable.AcceptChanges()
 
-                    Me.rptNs.DataSource = newDeptTable
+                    Me.rptNs.DataSource = newNSTable
                     rptNs.DataBind()
                     Dim value As String = "-1"
                     For i As Integer = 0 To rptNs.Items.Count - 1
@@ -419,12 +419,12 @@ Partial Class Laundry_DeptOutletMapping
 
                     Dim value As String = ""
                     With rptNs
-                        newDeptTable.Clear()
+                        newNSTable.Clear()
                         For RepeaterItm As Integer = 0 To rptNs.Items.Count - 1
                             ' A saved station is kept and flagged Removed = 1. An unsaved one is
                             ' dropped from the table.
                             If e.CommandArgument <> DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Or DirectCast(.Items(RepeaterItm).FindControl("hidNSSaved"), HtmlInputHidden).Value = 1 Then
-                                row = newDeptTable.NewRow()
+                                row = newNSTable.NewRow()
                                 row("NS_CODE") = DirectCast(.Items(RepeaterItm).FindControl("hdnNSCode"), HtmlInputHidden).Value
                                 row("NS_NAME") = DirectCast(.Items(RepeaterItm).FindControl("hdnNurName"), HtmlInputHidden).Value
                                 row("Saved") = DirectCast(.Items(RepeaterItm).FindControl("hidNSSaved"), HtmlInputHidden).Value
@@ -434,14 +434,14 @@ Partial Class Laundry_DeptOutletMapping
                                 Else
                                     row("Removed") = DirectCast(.Items(RepeaterItm).FindControl("hidNSRemoved"), HtmlInputHidden).Value
                                 End If
-                                newDeptTable.Rows.Add(row)
+                                newNSTable.Rows.Add(row)
                             ElseIf e.CommandArgument = DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Then
                                 value = DirectCast(.Items(RepeaterItm).FindControl("hdnNSCode"), HtmlInputHidden).Value
                             End If
                         Next
                     End With
-                    newDeptTable.AcceptChanges()
-                    Me.rptNs.DataSource = newDeptTable
+                    newNSTable.AcceptChanges()
+                    Me.rptNs.DataSource = newNSTable
                     rptNs.DataBind()
                     ' Removes ",code," from hdnNsId plus a comma, so this depends on the
                     ' comma-separated format.
@@ -472,12 +472,12 @@ Partial Class Laundry_DeptOutletMapping
     Protected Sub rptTheat_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles rptTheat.ItemCommand
 
         'th outlets
-        Dim newDeptTable As New DataTable()
-        newDeptTable.Columns.Add("TH_CODE")
-        newDeptTable.Columns.Add("THC_DESC")
-        newDeptTable.Columns.Add("Removed")
-        newDeptTable.Columns.Add("Saved")
-        newDeptTable.Columns.Add("ItemSlno")
+        Dim newThTable As New DataTable()
+        newThTable.Columns.Add("TH_CODE")
+        newThTable.Columns.Add("THC_DESC")
+        newThTable.Columns.Add("Removed")
+        newThTable.Columns.Add("Saved")
+        newThTable.Columns.Add("ItemSlno")
         Dim row As DataRow
 
         Try
@@ -496,25 +496,25 @@ Partial Class Laundry_DeptOutletMapping
                     End With
                     For i As Integer = 0 To rptTheat.Items.Count - 1
                         With rptTheat
-                            row = newDeptTable.NewRow()
+                            row = newThTable.NewRow()
                             row("TH_CODE") = DirectCast(.Items(i).FindControl("hdnthcode"), HtmlInputHidden).Value
                             row("THC_DESC") = DirectCast(.Items(i).FindControl("hdnthcdesc"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidThRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidThSaved"), HtmlInputHidden).Value
                             row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
-                            newDeptTable.Rows.Add(row)
+                            newThTable.Rows.Add(row)
                         End With
                     Next
-                    newDeptTable.AcceptChanges()
+                    newThTable.AcceptChanges()
                     With Me.rptTheat.Controls(0).Controls(0)
                         ' An edit-mode match is reused, a new code becomes a fresh row that is not
                         ' saved and not removed, and any listed code, including removed ones, is
                         ' rejected.
-                        If newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidThfootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
+                        If newThTable.Select("ItemSlno='" + DirectCast(.FindControl("hidThfootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
                             hdnMode.Value = ""
-                            row = newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidThfootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
-                        ElseIf newDeptTable.Select("TH_CODE='" + DirectCast(.FindControl("hdnthcode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            row = newDeptTable.NewRow()
+                            row = newThTable.Select("ItemSlno='" + DirectCast(.FindControl("hidThfootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
+                        ElseIf newThTable.Select("TH_CODE='" + DirectCast(.FindControl("hdnthcode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            row = newThTable.NewRow()
                             row("Saved") = 0
                             row("Removed") = 0
                         Else
@@ -525,15 +525,15 @@ Partial Class Laundry_DeptOutletMapping
                         row("TH_CODE") = DirectCast(.FindControl("hdnthcode"), HtmlInputHidden).Value
                         row("THC_DESC") = DirectCast(.FindControl("txtthname"), HtmlInputText).Value
 
-                        If newDeptTable.Select("TH_CODE='" + DirectCast(.FindControl("hdnthcode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            newDeptTable.Rows.Add(row)
+                        If newThTable.Select("TH_CODE='" + DirectCast(.FindControl("hdnthcode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            newThTable.Rows.Add(row)
                         End If
                     End With
 
                     'end
-                    newDeptTable.AcceptChanges()
+                    newThTable.AcceptChanges()
 
-                    Me.rptTheat.DataSource = newDeptTable
+                    Me.rptTheat.DataSource = newThTable
                     rptTheat.DataBind()
                     Dim value As String = "-1"
                     For i As Integer = 0 To rptTheat.Items.Count - 1
@@ -547,12 +547,12 @@ Partial Class Laundry_DeptOutletMapping
 
                     Dim value As String = ""
                     With rptTheat
-                        newDeptTable.Clear()
+                        newThTable.Clear()
                         For RepeaterItm As Integer = 0 To rptTheat.Items.Count - 1
                             ' A saved theatre is kept and flagged Removed = 1. An unsaved one is
                             ' dropped from the table.
                             If e.CommandArgument <> DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Or DirectCast(.Items(RepeaterItm).FindControl("hidThSaved"), HtmlInputHidden).Value = 1 Then
-                                row = newDeptTable.NewRow()
+                                row = newThTable.NewRow()
                                 row("TH_CODE") = DirectCast(.Items(RepeaterItm).FindControl("hdnthcode"), HtmlInputHidden).Value
                                 row("THC_DESC") = DirectCast(.Items(RepeaterItm).FindControl("hdnthcdesc"), HtmlInputHidden).Value
                                 row("Saved") = DirectCast(.Items(RepeaterItm).FindControl("hidThSaved"), HtmlInputHidden).Value
@@ -562,14 +562,14 @@ Partial Class Laundry_DeptOutletMapping
                                 Else
                                     row("Removed") = DirectCast(.Items(RepeaterItm).FindControl("hidThRemoved"), HtmlInputHidden).Value
                                 End If
-                                newDeptTable.Rows.Add(row)
+                                newThTable.Rows.Add(row)
                             ElseIf e.CommandArgument = DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Then
                                 value = DirectCast(.Items(RepeaterItm).FindControl("hdnthcode"), HtmlInputHidden).Value
                             End If
                         Next
                     End With
-                    newDeptTable.AcceptChanges()
-                    Me.rptTheat.DataSource = newDeptTable
+                    newThTable.AcceptChanges()
+                    Me.rptTheat.DataSource = newThTable
                     rptTheat.DataBind()
                     ' Removes ",code," from hdnTheatId plus a comma, which relies on the
                     ' comma-separated format.
@@ -600,13 +600,13 @@ Partial Class Laundry_DeptOutletMapping
     ''' also travels with each row.
     ''' </summary>
     Protected Sub rptOtherout_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles rptOtherout.ItemCommand
-        Dim newDeptTable As New DataTable()
-        newDeptTable.Columns.Add("OU_CODE")
-        newDeptTable.Columns.Add("OUC_DESC")
-        newDeptTable.Columns.Add("OUC_TYPE")
-        newDeptTable.Columns.Add("Removed")
-        newDeptTable.Columns.Add("Saved")
-        newDeptTable.Columns.Add("ItemSlno")
+        Dim newOtherTable As New DataTable()
+        newOtherTable.Columns.Add("OU_CODE")
+        newOtherTable.Columns.Add("OUC_DESC")
+        newOtherTable.Columns.Add("OUC_TYPE")
+        newOtherTable.Columns.Add("Removed")
+        newOtherTable.Columns.Add("Saved")
+        newOtherTable.Columns.Add("ItemSlno")
 
         Dim row As DataRow
         Try
@@ -625,26 +625,26 @@ Partial Class Laundry_DeptOutletMapping
                     End With
                     For i As Integer = 0 To rptOtherout.Items.Count - 1
                         With rptOtherout
-                            row = newDeptTable.NewRow()
+                            row = newOtherTable.NewRow()
                             row("OU_CODE") = DirectCast(.Items(i).FindControl("hdnitOuCode"), HtmlInputHidden).Value
                             row("OUC_DESC") = DirectCast(.Items(i).FindControl("hdnOuDesc"), HtmlInputHidden).Value
                             row("OUC_TYPE") = DirectCast(.Items(i).FindControl("hdnOuType"), HtmlInputHidden).Value
                             row("Removed") = DirectCast(.Items(i).FindControl("hidOuRemoved"), HtmlInputHidden).Value
                             row("Saved") = DirectCast(.Items(i).FindControl("hidOuSaved"), HtmlInputHidden).Value
                             row("ItemSlno") = DirectCast(.Items(i).FindControl("hiditemslno"), HtmlInputHidden).Value
-                            newDeptTable.Rows.Add(row)
+                            newOtherTable.Rows.Add(row)
                         End With
                     Next
-                    newDeptTable.AcceptChanges()
+                    newOtherTable.AcceptChanges()
                     With Me.rptOtherout.Controls(0).Controls(0)
                         ' An edit-mode match is reused, a new code becomes a fresh row that is not
                         ' saved and not removed, and any listed code, including removed ones, is
                         ' rejected.
-                        If newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidOufootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
+                        If newOtherTable.Select("ItemSlno='" + DirectCast(.FindControl("hidOufootritemslno"), HtmlInputHidden).Value + "'").Count() <> 0 And hdnMode.Value = "E" Then
                             hdnMode.Value = ""
-                            row = newDeptTable.Select("ItemSlno='" + DirectCast(.FindControl("hidOufootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
-                        ElseIf newDeptTable.Select("OU_CODE='" + DirectCast(.FindControl("hdnoucode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            row = newDeptTable.NewRow()
+                            row = newOtherTable.Select("ItemSlno='" + DirectCast(.FindControl("hidOufootritemslno"), HtmlInputHidden).Value + "'").FirstOrDefault()
+                        ElseIf newOtherTable.Select("OU_CODE='" + DirectCast(.FindControl("hdnoucode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            row = newOtherTable.NewRow()
                             row("Saved") = 0
                             row("Removed") = 0
                         Else
@@ -658,15 +658,15 @@ Partial Class Laundry_DeptOutletMapping
                         row("OUC_TYPE") = DirectCast(.FindControl("hdnOuType"), HtmlInputHidden).Value
                         row("OUC_DESC") = DirectCast(.FindControl("txtOtherOutlets"), HtmlInputText).Value
 
-                        If newDeptTable.Select("OU_CODE='" + DirectCast(.FindControl("hdnoucode"), HtmlInputHidden).Value + "'").Count() = 0 Then
-                            newDeptTable.Rows.Add(row)
+                        If newOtherTable.Select("OU_CODE='" + DirectCast(.FindControl("hdnoucode"), HtmlInputHidden).Value + "'").Count() = 0 Then
+                            newOtherTable.Rows.Add(row)
                         End If
                     End With
 
                     'end
-                    newDeptTable.AcceptChanges()
+                    newOtherTable.AcceptChanges()
 
-                    Me.rptOtherout.DataSource = newDeptTable
+                    Me.rptOtherout.DataSource = newOtherTable
                     rptOtherout.DataBind()
                     Dim value As String = "-1"
                     For i As Integer = 0 To rptOtherout.Items.Count - 1
@@ -680,12 +680,12 @@ Partial Class Laundry_DeptOutletMapping
 
                     Dim value As String = ""
                     With rptOtherout
-                        newDeptTable.Clear()
+                        newOtherTable.Clear()
                         For RepeaterItm As Integer = 0 To rptOtherout.Items.Count - 1
                             ' A saved outlet is kept and flagged Removed = 1. An unsaved one is
                             ' dropped from the table.
                             If e.CommandArgument <> DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Or DirectCast(.Items(RepeaterItm).FindControl("hidOuSaved"), HtmlInputHidden).Value = 1 Then
-                                row = newDeptTable.NewRow()
+                                row = newOtherTable.NewRow()
                                 row("OU_CODE") = DirectCast(.Items(RepeaterItm).FindControl("hdnitOuCode"), HtmlInputHidden).Value
                                 row("OUC_DESC") = DirectCast(.Items(RepeaterItm).FindControl("hdnOuDesc"), HtmlInputHidden).Value
                                 row("OUC_TYPE") = DirectCast(.Items(RepeaterItm).FindControl("hdnOuType"), HtmlInputHidden).Value
@@ -696,14 +696,14 @@ Partial Class Laundry_DeptOutletMapping
                                 Else
                                     row("Removed") = DirectCast(.Items(RepeaterItm).FindControl("hidOuRemoved"), HtmlInputHidden).Value
                                 End If
-                                newDeptTable.Rows.Add(row)
+                                newOtherTable.Rows.Add(row)
                             ElseIf e.CommandArgument = DirectCast(.Items(RepeaterItm).FindControl("hiditemslno"), HtmlInputHidden).Value Then
                                 value = DirectCast(.Items(RepeaterItm).FindControl("hdnitOuCode"), HtmlInputHidden).Value
                             End If
                         Next
                     End With
-                    newDeptTable.AcceptChanges()
-                    Me.rptOtherout.DataSource = newDeptTable
+                    newOtherTable.AcceptChanges()
+                    Me.rptOtherout.DataSource = newOtherTable
                     rptOtherout.DataBind()
                     ' Removes ",code," from hdnOthId plus a comma, which relies on the
                     ' comma-separated format.
