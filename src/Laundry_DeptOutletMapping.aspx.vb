@@ -33,10 +33,10 @@ Partial Class Laundry_DeptOutletMapping
     ''' </summary>
     Private Sub LoadGrids()
         'GetSavedOutlets
-        Dim _objLAuNDRY As New LaundryBLL()
+        Dim objLaundry As New LaundryBLL()
         ' This reads Session("HoCode"), not ddlHospital. A reload after saving therefore shows the
         ' session hospital's mapping.
-        Dim dtLoadOutlets As DataTable = _objLAuNDRY.GetSavedOutlets(Session("HoCode"))
+        Dim dtLoadOutlets As DataTable = objLaundry.GetSavedOutlets(Session("HoCode"))
         If dtLoadOutlets.Rows.Count > 0 Then
             Dim row As DataRow
             'Department
@@ -169,9 +169,9 @@ Partial Class Laundry_DeptOutletMapping
     ''' </summary>
     Private Sub LoadHospital()
         Try
-            Dim objHospLog As New MultiHospitalBLL()
-            Dim datatableOftags As DataTable = objHospLog.RetrieveAsDt(New Criteria())
-            ddlHospital.DataSource = datatableOftags
+            Dim objMultiHospital As New MultiHospitalBLL()
+            Dim dtHospitals As DataTable = objMultiHospital.RetrieveAsDt(New Criteria())
+            ddlHospital.DataSource = dtHospitals
             ddlHospital.DataTextField = "MultiHospitalName"
             ddlHospital.DataValueField = "MH_Code"
             ddlHospital.DataBind()
@@ -852,9 +852,9 @@ Partial Class Laundry_DeptOutletMapping
     Sub LoadLLoutlets()
         Try
             Dim dt As New DataTable()
-            Dim objDr As New ListItem()
-            objDr.Value = "0"
-            objDr.Text = "--Select--"
+            Dim objSelectItem As New ListItem()
+            objSelectItem.Value = "0"
+            objSelectItem.Text = "--Select--"
             dt = New TheaterBLL().Getoutlets("U", Trim(Session("HoCode")))
 
             If dt.Rows.Count > 0 Then
@@ -868,7 +868,7 @@ Partial Class Laundry_DeptOutletMapping
             ' DataBind replaces the existing items, so the placeholder is inserted afterwards at
             ' index 0. btnSave_Click relies on that index.
             ddlLLOutlet.DataBind()
-            ddlLLOutlet.Items.Insert(0, objDr)
+            ddlLLOutlet.Items.Insert(0, objSelectItem)
             Dim DefaultLLoutlet As Object = New Object()
             DefaultLLoutlet = New LaundryBLL().GetDefaultLLoutlet(Trim(Session("HoCode")))
             ' If the default code is not among the items, FindByValue returns Nothing and selecting
