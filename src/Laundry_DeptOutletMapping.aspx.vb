@@ -797,10 +797,9 @@ Partial Class Laundry_DeptOutletMapping
                 .MultiHospitalCode = ddlHospital.SelectedValue
             End With
 
-            Dim saveResult As Object = New Object()
+            Dim saveResult As Object
             Dim strLLOutCode As String = ""
-            Dim strHoscode As String = ""
-            strHoscode = ddlHospital.SelectedValue
+            Dim strHoscode As String = ddlHospital.SelectedValue
             ' Index 0 is the "--Select--" item inserted in LoadLLoutlets. Leaving it selected
             ' sends an empty laundry outlet code.
             If Not (ddlLLOutlet.SelectedIndex = 0) Then
@@ -851,7 +850,7 @@ Partial Class Laundry_DeptOutletMapping
     ''' </summary>
     Sub LoadLLoutlets()
         Try
-            Dim dt As New DataTable()
+            Dim dt As DataTable
             Dim objSelectItem As New ListItem()
             objSelectItem.Value = "0"
             objSelectItem.Text = "--Select--"
@@ -869,8 +868,7 @@ Partial Class Laundry_DeptOutletMapping
             ' index 0. btnSave_Click relies on that index.
             ddlLLOutlet.DataBind()
             ddlLLOutlet.Items.Insert(0, objSelectItem)
-            Dim DefaultLLoutlet As Object = New Object()
-            DefaultLLoutlet = New LaundryBLL().GetDefaultLLoutlet(Trim(Session("HoCode")))
+            Dim DefaultLLoutlet As Object = New LaundryBLL().GetDefaultLLoutlet(Trim(Session("HoCode")))
             ' If the default code is not among the items, FindByValue returns Nothing and selecting
             ' it throws. The catch then shows the warning and logs the error.
             If Not (IsNothing(DefaultLLoutlet)) Then
